@@ -151,6 +151,7 @@ Partial Class frmStoricoProduzione
         '
         'DataReportDataGridView
         '
+        Me.DataReportDataGridView.AllowUserToAddRows = False
         Me.DataReportDataGridView.AutoGenerateColumns = False
         Me.DataReportDataGridView.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataReportDataGridView.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1, Me.nCol, Me.TimeCol, Me.Tipo, Me.QuotaAsseOrizzontale, Me.QuotaAsseVerticale})

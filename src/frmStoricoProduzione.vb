@@ -60,7 +60,7 @@ Public Class frmStoricoProduzione
     'cmdFilter
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        DataReportBindingSource.Filter = "TimeCol >= '" & (String.Format("{0:dd/MM/yyyy}", dateFrom.Value.Date & "'")) & " and TimeCol <= '" & (String.Format("{0:dd/MM/yyyy}", dateTo.Value.Date & "'"))
+        DataReportBindingSource.Filter = "TimeCol >= '" & (String.Format("{0:dd/MM/yyyy}", dateFrom.Value.Date & "'")) & " and TimeCol < '" & (String.Format("{0:dd/MM/yyyy}", dateTo.Value.Date.AddDays(1) & "'"))
 
         columnNumbering()
 
@@ -104,9 +104,9 @@ Public Class frmStoricoProduzione
         Try
             With DataReportDataGridView
 
-                ' Stops one short of the last row, which is the blank new-record row the grid
-                ' shows while adding rows is allowed.
-                For i = 0 To .Rows.Count - 2
+                ' Every row is a record: the grid shows no new-record row, as adding rows is
+                ' not allowed.
+                For i = 0 To .Rows.Count - 1
                     .Rows(i).Cells(1).Value = (i + 1).ToString
                 Next
 
