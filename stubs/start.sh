@@ -35,6 +35,6 @@ fi
 cd "$1"
 MONO_IOMAP=all mono industry40.exe & program=$!
 mono "$2"
-# Under Xvfb nobody can close the program: quitting the stand-in ends it too.
-if [ -n "${xvfb:-}" ]; then kill $program; wait $program; kill $xvfb; fi
+# Under Xvfb the program may still run: quitting the stand-in ends it too (quietly if Exit did).
+if [ -n "${xvfb:-}" ]; then kill $program 2>/dev/null; wait $program; kill $xvfb; fi
 wait' start "$bin" "$root/stubs/PanelServer/bin/Debug/net48/PanelServer.exe"
