@@ -65,7 +65,10 @@ Public Class alrAlarmSystem
         Try
             If File.Exists(fName) Then
                 f = File.OpenText(fName)
-                oneLine = f.ReadToEnd.Split(Environment.NewLine)
+                ' Lines end in CR LF or in LF; the empty entries between them and after the last
+                ' line break are dropped.
+                oneLine = f.ReadToEnd.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                f.Close()
                 ix = UBound(oneLine)
                 For nLinea = 0 To ix
                     row = oneLine(nLinea).Split(",")
@@ -321,6 +324,8 @@ Public Class alrAlrGroup
         ' or the key to the collection
         ' and either data type can be passed in.
         mCol.Remove(vntIndexKey)
+        ' As in addAlarm, MoveNext relies on this cached count.
+        iCount = mCol.Count()
     End Sub
 
     Public Function itemExists(sKey As String) As Boolean

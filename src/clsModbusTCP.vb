@@ -53,8 +53,9 @@ Public Class clsModbusTCP
                 mResponseMessage = String.Format("Connected: {0}", mSocket.Connected)
             End If
 
-            ' Any socket error during connect leaves commBrokenAtStart, which the read methods
-            ' treat as do-not-send.
+            mSocket.Close()
+            ' Any socket error during connect leaves commBrokenAtStart, which the read and write
+            ' methods treat as do-not-send.
             mConnStatus = commStatus.commBrokenAtStart
             Return mConnStatus
         End Try
@@ -182,7 +183,8 @@ Public Class clsModbusTCP
         Threading.Thread.Sleep(100)
         readBytes = Read()
 
-        If Not IsDBNull(readBytes) Then
+        ' A zero-byte receive means the panel closed the connection.
+        If readBytes.Length > 0 Then
 
             ' Reply layout: byte 7 function code, byte 8 byte count, data from 9. An exception
             ' reply has bit 7 of the function code set, fails the match and returns empty.
@@ -215,13 +217,14 @@ Public Class clsModbusTCP
 
         Dim readBytes() As Byte
 
+        If (mConnStatus = commStatus.commDisconnected Or mConnStatus = commStatus.commBrokenAtStart) Then Exit Sub
+
         ' Registers go out big-endian, two bytes each.
         Dim dt() As Byte = DataType.Word.ToByteArray(values)
         Dim frame = formatWriteHoldingRegisters(id, address, functionCode, dt)
         Write(frame)
         Threading.Thread.Sleep(100)
-        ' The reply is read and discarded; the connection state is neither checked before sending
-        ' nor updated after.
+        ' The reply is read and discarded; the connection state is not updated after.
         readBytes = Read()
 
     End Sub
@@ -241,7 +244,7 @@ Public Class clsModbusTCP
         Threading.Thread.Sleep(100)
         readBytes = Read()
 
-        If Not IsDBNull(readBytes) Then
+        If readBytes.Length > 0 Then
 
             If readBytes.Length > 8 Then
                 Dim dataLen As Byte = readBytes(8)
@@ -269,6 +272,8 @@ Public Class clsModbusTCP
     Public Sub booleanSyncWrite(ByVal startAddress As UInt16, ByVal boolVar As Byte)
         Dim functionCode As Byte = &H5
         Dim id As UInt16 = functionCode
+
+        If (mConnStatus = commStatus.commDisconnected Or mConnStatus = commStatus.commBrokenAtStart) Then Exit Sub
 
         Dim frame = formatWriteSingleCoil(id, startAddress, functionCode, boolVar)
         Write(frame)

@@ -188,17 +188,19 @@ Public Class frmMain
 	'----------------------------
 	Private Sub panelUpdate(largeCol() As UInt16, smallCol() As UInt16)
 		Dim dataChange As Boolean = False
+		Dim cella As UInt16
 		'--------------
 		With DataGridView1
 			For riga As Integer = 0 To .RowCount - 1
-				' A cell that is not a whole number from 0 to 65535 makes Convert.ToUInt16 throw
-				' here. Column input is limited to 4 characters.
-				If Not (Convert.ToUInt16(DataGridView1.Rows(riga).Cells(0).Value) = largeCol(riga)) Then
-					largeCol(riga) = Convert.ToUInt16(DataGridView1.Rows(riga).Cells(0).Value)
+				' A cell that is not a whole number from 0 to 65535, such as a cleared one, is not
+				' sent, and the next poll shows the panel's value again. Column input is limited to
+				' 4 characters.
+				If UInt16.TryParse(Convert.ToString(DataGridView1.Rows(riga).Cells(0).Value), cella) AndAlso Not (cella = largeCol(riga)) Then
+					largeCol(riga) = cella
 					dataChange = True
 				End If
-				If Not (Convert.ToUInt16(DataGridView1.Rows(riga).Cells(1).Value) = smallCol(riga)) Then
-					smallCol(riga) = Convert.ToUInt16(DataGridView1.Rows(riga).Cells(1).Value)
+				If UInt16.TryParse(Convert.ToString(DataGridView1.Rows(riga).Cells(1).Value), cella) AndAlso Not (cella = smallCol(riga)) Then
+					smallCol(riga) = cella
 					dataChange = True
 				End If
 			Next
@@ -294,28 +296,28 @@ Public Class frmMain
 			'-----------------------------------------------------------------------------
 			panelUpdate_TS(gmLARGEProductionList, gmSMALLProductionList)
 			L_UIntArray = cMTCP.holdRegistersSyncRead(9999, 40)
-			If Not (IsDBNull(L_UIntArray)) Then
+			If L_UIntArray.Length > 0 Then
 				Array.Copy(L_UIntArray, 0, gmLARGEProductionList, 0, gmLARGEProductionList.Length)
 				Array.Copy(L_UIntArray, 20, gmSMALLProductionList, 0, gmSMALLProductionList.Length)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
 			L_UIntArray = cMTCP.holdRegistersSyncRead(10069, 2)
-			If Not (IsDBNull(L_UIntArray)) Then
+			If L_UIntArray.Length > 0 Then
 				gmORIZONTALAxisPos = L_UIntArray(0)
 				gmVERTICALAxisPos = L_UIntArray(1)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
 			L_UIntArray = cMTCP.holdRegistersSyncRead(10049, 22)
-			If Not (IsDBNull(L_UIntArray)) Then
+			If L_UIntArray.Length > 0 Then
 				Array.Copy(L_UIntArray, 0, gmLARGEExtensionQuotes, 0, gmLARGEExtensionQuotes.Length)
 				Array.Copy(L_UIntArray, 11, gmSMALLExtensionQuotes, 0, gmSMALLExtensionQuotes.Length)
 			End If
 			'-----------------------
 			L_BoolArray = Nothing
 			L_BoolArray = cMTCP.booleanSyncRead(0, 45)
-			If Not (IsDBNull(L_BoolArray)) Then
+			If L_BoolArray.Length > 0 Then
 				Array.Copy(L_BoolArray, 0, gmControlBits, 0, gmControlBits.Length)
 			End If
 			'------------------------------------------------------------------------------
@@ -373,7 +375,7 @@ Public Class frmMain
 			'------------------------------------------------------ 
 			L_BoolArray = Nothing
 			L_BoolArray = cMTCP.booleanSyncRead(12, 4)
-			If Not (IsDBNull(L_BoolArray)) Then
+			If L_BoolArray.Length > 0 Then
 				ReDim Preserve gmAlarmBits(3)
 				Array.Copy(L_BoolArray, 0, gmAlarmBits, 0, gmAlarmBits.Length)
 				' alarmWord is declared outside the loop, so a failed read keeps the previous

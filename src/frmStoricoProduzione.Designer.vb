@@ -218,7 +218,7 @@ Partial Class frmStoricoProduzione
         'QuotaAsseOrizzontale
         '
         Me.QuotaAsseOrizzontale.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
-        Me.QuotaAsseOrizzontale.DataPropertyName = "QuotaAsseVerticale"
+        Me.QuotaAsseOrizzontale.DataPropertyName = "QuotaAsseOrizzontale"
         Me.QuotaAsseOrizzontale.HeaderText = "Quota orizz."
         Me.QuotaAsseOrizzontale.Name = "QuotaAsseOrizzontale"
         Me.QuotaAsseOrizzontale.ReadOnly = True
@@ -229,7 +229,7 @@ Partial Class frmStoricoProduzione
         'QuotaAsseVerticale
         '
         Me.QuotaAsseVerticale.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.QuotaAsseVerticale.DataPropertyName = "QuotaAsseOrizzontale"
+        Me.QuotaAsseVerticale.DataPropertyName = "QuotaAsseVerticale"
         Me.QuotaAsseVerticale.HeaderText = "Pressata"
         Me.QuotaAsseVerticale.Name = "QuotaAsseVerticale"
         Me.QuotaAsseVerticale.ReadOnly = True

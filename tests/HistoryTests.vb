@@ -44,6 +44,8 @@ Public Class HistoryTests
         Dim form As frmStoricoProduzione = openHistory(languageIndex)
         Try
             Assert.Equal({"1 " & normale & " 12 08:00", "2 BABY 11 15:30", "3 " & normale & " 10 09:00"}, shown(form))
+            ' The horizontal quote is under the horizontal header, the vertical one under pressing.
+            Assert.Equal({30, 31}, Ui(Function() New Integer() {CInt(form.DataReportDataGridView.Rows(0).Cells(4).Value), CInt(form.DataReportDataGridView.Rows(0).Cells(5).Value)}))
         Finally
             CloseForm(form)
             Settings.Default.languageIndex = 0

@@ -17,7 +17,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Connected_ShowsTheQueueThePanelHolds()
+    Public Sub Connected_ShowsTheQueueThePanelHolds_AndDisconnectedWhenThePanelCloses()
         Dim plc As PanelServer.PanelServer = Panel()
         fillQueues(plc)
         Dim main As frmMain = OpenMain()
@@ -26,6 +26,15 @@ Public Class MainWindowTests
             Assert.Equal(20, Ui(Function() main.DataGridView1.RowCount))
             Assert.Equal("1", Ui(Function() main.DataGridView1.Rows(0).Cells(0).Value.ToString))
             Assert.Equal("120", Ui(Function() main.DataGridView1.Rows(19).Cells(1).Value.ToString))
+            ' Once polling runs, the panel is switched off.
+            plc.Registers(9999) = 99
+            Assert.True(WaitFor(Function() main.DataGridView1.Rows(0).Cells(0).Value.ToString = "99", 8))
+            plc.Stop()
+            Try
+                Assert.True(WaitFor(Function() main.sbStatusBar.Items("lblStatus").Text = "Non connesso", 8))
+            Finally
+                plc.Start(8000)
+            End Try
         Finally
             CloseForm(main)
         End Try
@@ -40,6 +49,8 @@ Public Class MainWindowTests
             ' so the edit is made again until it has reached the panel.
             Assert.True(WaitFor(Function()
                                     With main.DataGridView1
+                                        ' A cleared cell is not sent, and the other edits still are.
+                                        .Rows(2).Cells(0).Value = DBNull.Value
                                         If plc.Registers(9999 + 3) <> 42 Then .Rows(3).Cells(0).Value = "42"
                                         If plc.Registers(10019 + 5) <> 7 Then .Rows(5).Cells(1).Value = "7"
                                     End With

@@ -59,6 +59,18 @@ Public Class RulesTests
         ' Coils 12 and 14 set: bits 0 and 2 of the word.
         group.Value = BoolArrayToUshort({True, False, True, False})
         Assert.Equal(2, CInt(alarmSystem.numActiveAlarms))
+        group.remove(1)
+        Assert.Equal({1, 2, 3}, group.Cast(Of alrOneAlarm).Select(Function(a) a.addrBit).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub InitAlarms_FileEndingInALineBreak_LoadsEveryLineWithoutTheBreaks()
+        Dim alrFile As String = Path.GetTempFileName()
+        File.WriteAllText(alrFile, "ALR:AB66.0,1,first" & vbCrLf & "ALR:AB66.1,1,second" & vbCrLf)
+        Dim alarmSystem As New alrAlarmSystem
+        Assert.Equal(2, CInt(alarmSystem.initAlarms(alrFile)))
+        Assert.Equal({"first", "second"}, alarmSystem.Cast(Of alrAlrGroup).Single().Cast(Of alrOneAlarm).Select(Function(a) a.Msg).ToArray())
+        File.Delete(alrFile)
     End Sub
 
     <Fact>

@@ -24,9 +24,9 @@ Public Class Int
 
 
     Public Shared Function FromBytes(ByVal LoVal As Byte, ByVal HiVal As Byte) As Int16
-        ' The product is Integer, so a high byte of &H80 or more gives 32768 or above and CShort
-        ' throws OverflowException instead of wrapping.
-        Return CShort(HiVal * 256 + LoVal)
+        ' The product is Integer, so a high byte of &H80 or more gives 32768 or above, which CWord
+        ' maps onto the negative range: {&HFF, &HFF} gives -1.
+        Return CWord(HiVal * 256 + LoVal)
     End Function
 
     Public Shared Function ToByteArray(ByVal value As Int16) As Byte()
@@ -79,8 +79,8 @@ Public Class DInt
 
     Public Shared Function FromBytes(ByVal v1 As Byte, ByVal v2 As Byte, ByVal v3 As Byte, ByVal v4 As Byte) As Integer
         ' Opposite order to FromByteArray: v1 is the least significant byte. A v4 of &H80 or more
-        ' exceeds Int32 and CInt throws.
-        Return CInt(v1 + (v2 * (2 ^ 8)) + (v3 * (2 ^ 16)) + (v4 * (2 ^ 24)))
+        ' exceeds Int32, and CDWord maps it onto the negative range.
+        Return CDWord(v1 + (v2 * (2 ^ 8)) + (v3 * (2 ^ 16)) + (v4 * (2 ^ 24)))
     End Function
 
     Public Shared Function ToByteArray(ByVal value As Int32) As Byte()
@@ -248,10 +248,11 @@ Public Class [Boolean]
 
         Dim result(arrayCount - 1) As Byte
         Dim index As Integer = 0
-        Dim currentValue As Integer = 0
+        ' The reversed flags begin with the last byte, whose unused high bits are skipped.
+        Dim currentValue As Integer = (8 - remain) Mod 8
 
-        ' When the count is a multiple of 8, bits(i) ends in bit i Mod 8 of byte i \ 8, matching
-        ' ToArray: 8 flags with only the first True give {&H01}.
+        ' bits(i) ends in bit i Mod 8 of byte i \ 8, matching ToArray: 8 flags with only the first
+        ' True give {&H01}.
         For shift = 0 To bits.Length - 1
             If bits(shift) Then result(index) = result(index) Or CByte(1 << (7 - currentValue))
             currentValue += 1

@@ -12,6 +12,7 @@ Public Class PanelServer
     Public ReadOnly Registers(65535) As UShort
     Private ReadOnly mLock As New Object
     Private mListener As TcpListener
+    Private ReadOnly mClients As New List(Of TcpClient)
 
     Public Sub Start(port As Integer)
         mListener = New TcpListener(IPAddress.Loopback, port)
@@ -21,6 +22,9 @@ Public Class PanelServer
                 Try
                     While True
                         Dim client As TcpClient = mListener.AcceptTcpClient()
+                        SyncLock mLock
+                            mClients.Add(client)
+                        End SyncLock
                         Dim session As New Thread(Sub() serve(client)) With {.IsBackground = True}
                         session.Start()
                     End While
@@ -31,8 +35,16 @@ Public Class PanelServer
         acceptLoop.Start()
     End Sub
 
+    ''' <summary>
+    ''' Stops listening and closes the open connections, as a panel that is switched off.
+    ''' </summary>
     Public Sub [Stop]()
         mListener.Stop()
+        SyncLock mLock
+            For Each client As TcpClient In mClients
+                client.Client.Shutdown(SocketShutdown.Both)
+            Next
+        End SyncLock
     End Sub
 
     Private Sub serve(client As TcpClient)
@@ -53,8 +65,11 @@ Public Class PanelServer
                     stream.Write(frame, 0, frame.Length)
                 End While
             Catch ex As IOException
-                ' The program closed the connection.
+                ' The program or Stop closed the connection.
             End Try
+            SyncLock mLock
+                mClients.Remove(client)
+            End SyncLock
         End Using
     End Sub
 
