@@ -48,36 +48,36 @@ Public Class frmMain
 		'--------------------------------------------
 		If mMTCP.ServerState = clsModbusTCP.commStatus.commConnected Then
 			'--------------------------------------
-			L_UIntArray = mMTCP.holdRegistersSyncRead(9999, 40)
+			L_UIntArray = mMTCP.holdRegistersSyncRead(PRODUCTIONLISTADDRESS, 40)
 			If Not (IsDBNull(L_UIntArray)) Then
 				' The 40 registers from 9999 are split in half: 40 / 2 - 1 = 19 gives two arrays
 				' of 20. Words 0-19 go to LARGE and words 20-39 go to SMALL.
 				ReDim Preserve gmSMALLProductionList(CInt(L_UIntArray.Length / 2) - 1)
 				ReDim Preserve gmLARGEProductionList(CInt(L_UIntArray.Length / 2) - 1)
 				Array.Copy(L_UIntArray, 0, gmLARGEProductionList, 0, gmLARGEProductionList.Length)
-				Array.Copy(L_UIntArray, 20, gmSMALLProductionList, 0, gmSMALLProductionList.Length)
+				Array.Copy(L_UIntArray, PRODUCTIONLISTROWS, gmSMALLProductionList, 0, gmSMALLProductionList.Length)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
-			L_UIntArray = mMTCP.holdRegistersSyncRead(10069, 2)
+			L_UIntArray = mMTCP.holdRegistersSyncRead(AXISQUOTESADDRESS, 2)
 			If Not (IsDBNull(L_UIntArray)) Then
 				gmORIZONTALAxisPos = L_UIntArray(0)
 				gmVERTICALAxisPos = L_UIntArray(1)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
-			L_UIntArray = mMTCP.holdRegistersSyncRead(10049, 22)
+			L_UIntArray = mMTCP.holdRegistersSyncRead(EXSTENSIONQUOTESADDRESS, 22)
 			If Not (IsDBNull(L_UIntArray)) Then
 				' The 22 registers from 10049 split into 11 per side. The SMALL quotes start at
 				' word 11.
 				ReDim Preserve gmLARGEExtensionQuotes(CInt(L_UIntArray.Length / 2) - 1)
 				ReDim Preserve gmSMALLExtensionQuotes(CInt(L_UIntArray.Length / 2) - 1)
 				Array.Copy(L_UIntArray, 0, gmLARGEExtensionQuotes, 0, gmLARGEExtensionQuotes.Length)
-				Array.Copy(L_UIntArray, 11, gmSMALLExtensionQuotes, 0, gmSMALLExtensionQuotes.Length)
+				Array.Copy(L_UIntArray, EXTENSIONQUOTES, gmSMALLExtensionQuotes, 0, gmSMALLExtensionQuotes.Length)
 			End If
 			'-----------------------
 			L_BoolArray = Nothing
-			L_BoolArray = mMTCP.booleanSyncRead(0, 45)
+			L_BoolArray = mMTCP.booleanSyncRead(CONTROLBITSADDRESS, CONTROLBITSNUMBER)
 			If Not (IsDBNull(L_BoolArray)) Then
 				ReDim Preserve gmControlBits(44)
 				Array.Copy(L_BoolArray, 0, gmControlBits, 0, gmControlBits.Length)
@@ -209,7 +209,7 @@ Public Class frmMain
 		If dataChange Then
 			' The large queue starts at register 9999 and the small one at 10019 (9999 + 20). This
 			' matches the 40-word block that is read back.
-			mMTCP.holdRegistersSyncWrite(9999, largeCol)
+			mMTCP.holdRegistersSyncWrite(PRODUCTIONLISTADDRESS, largeCol)
 			mMTCP.holdRegistersSyncWrite(10019, smallCol)
 		End If
 	End Sub
@@ -295,28 +295,28 @@ Public Class frmMain
 			' LEGGE DATI DAL PLC E AGGIORNA I DATA_MEMBERS
 			'-----------------------------------------------------------------------------
 			panelUpdate_TS(gmLARGEProductionList, gmSMALLProductionList)
-			L_UIntArray = cMTCP.holdRegistersSyncRead(9999, 40)
+			L_UIntArray = cMTCP.holdRegistersSyncRead(PRODUCTIONLISTADDRESS, 40)
 			If L_UIntArray.Length > 0 Then
 				Array.Copy(L_UIntArray, 0, gmLARGEProductionList, 0, gmLARGEProductionList.Length)
-				Array.Copy(L_UIntArray, 20, gmSMALLProductionList, 0, gmSMALLProductionList.Length)
+				Array.Copy(L_UIntArray, PRODUCTIONLISTROWS, gmSMALLProductionList, 0, gmSMALLProductionList.Length)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
-			L_UIntArray = cMTCP.holdRegistersSyncRead(10069, 2)
+			L_UIntArray = cMTCP.holdRegistersSyncRead(AXISQUOTESADDRESS, 2)
 			If L_UIntArray.Length > 0 Then
 				gmORIZONTALAxisPos = L_UIntArray(0)
 				gmVERTICALAxisPos = L_UIntArray(1)
 			End If
 			'-----------------------
 			L_UIntArray = Nothing
-			L_UIntArray = cMTCP.holdRegistersSyncRead(10049, 22)
+			L_UIntArray = cMTCP.holdRegistersSyncRead(EXSTENSIONQUOTESADDRESS, 22)
 			If L_UIntArray.Length > 0 Then
 				Array.Copy(L_UIntArray, 0, gmLARGEExtensionQuotes, 0, gmLARGEExtensionQuotes.Length)
-				Array.Copy(L_UIntArray, 11, gmSMALLExtensionQuotes, 0, gmSMALLExtensionQuotes.Length)
+				Array.Copy(L_UIntArray, EXTENSIONQUOTES, gmSMALLExtensionQuotes, 0, gmSMALLExtensionQuotes.Length)
 			End If
 			'-----------------------
 			L_BoolArray = Nothing
-			L_BoolArray = cMTCP.booleanSyncRead(0, 45)
+			L_BoolArray = cMTCP.booleanSyncRead(CONTROLBITSADDRESS, CONTROLBITSNUMBER)
 			If L_BoolArray.Length > 0 Then
 				Array.Copy(L_BoolArray, 0, gmControlBits, 0, gmControlBits.Length)
 			End If
@@ -334,7 +334,7 @@ Public Class frmMain
 				' The queue shifts up from the pressed position. Example: currentNoButton = 1
 				' moves entries 2-19 to 1-18 and leaves entry 0 unchanged. Entry 19 is then
 				' zeroed.
-				For index As Integer = currentNoButton To 20 - 2
+				For index As Integer = currentNoButton To PRODUCTIONLISTROWS - 2
 					gmLARGEProductionList(index) = gmLARGEProductionList(index + 1)
 					gmSMALLProductionList(index) = gmSMALLProductionList(index + 1)
 				Next
@@ -343,10 +343,10 @@ Public Class frmMain
 				'----------------------
 				ReDim Preserve largeToSend(19)
 				ReDim Preserve smallToSend(19)
-				Array.Copy(gmLARGEProductionList, 0, largeToSend, 0, 20)
-				Array.Copy(gmSMALLProductionList, 0, smallToSend, 0, 20)
+				Array.Copy(gmLARGEProductionList, 0, largeToSend, 0, PRODUCTIONLISTROWS)
+				Array.Copy(gmSMALLProductionList, 0, smallToSend, 0, PRODUCTIONLISTROWS)
 				'========================
-				cMTCP.holdRegistersSyncWrite(9999, largeToSend)
+				cMTCP.holdRegistersSyncWrite(PRODUCTIONLISTADDRESS, largeToSend)
 				cMTCP.holdRegistersSyncWrite(10019, smallToSend)
 			End If
 			'------------------------------------------------------ 
@@ -374,7 +374,7 @@ Public Class frmMain
 			End If
 			'------------------------------------------------------ 
 			L_BoolArray = Nothing
-			L_BoolArray = cMTCP.booleanSyncRead(12, 4)
+			L_BoolArray = cMTCP.booleanSyncRead(ALARMADDRESS, ALARMNUMBER)
 			If L_BoolArray.Length > 0 Then
 				ReDim Preserve gmAlarmBits(3)
 				Array.Copy(L_BoolArray, 0, gmAlarmBits, 0, gmAlarmBits.Length)
