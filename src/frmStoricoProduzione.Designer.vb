@@ -30,7 +30,7 @@ Partial Class frmStoricoProduzione
         Me.cmdBabyFilter = New System.Windows.Forms.Button()
         Me.cmdNormalFilter = New System.Windows.Forms.Button()
         Me.dateTo = New System.Windows.Forms.DateTimePicker()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdFilter = New System.Windows.Forms.Button()
         Me.dateFrom = New System.Windows.Forms.DateTimePicker()
         Me.sbStatusBar = New System.Windows.Forms.StatusStrip()
         Me.lblMess = New System.Windows.Forms.ToolStripStatusLabel()
@@ -62,7 +62,7 @@ Partial Class frmStoricoProduzione
         Me.Panel1.Controls.Add(Me.cmdBabyFilter)
         Me.Panel1.Controls.Add(Me.cmdNormalFilter)
         Me.Panel1.Controls.Add(Me.dateTo)
-        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Controls.Add(Me.cmdFilter)
         Me.Panel1.Controls.Add(Me.dateFrom)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
@@ -104,15 +104,15 @@ Partial Class frmStoricoProduzione
         Me.dateTo.Size = New System.Drawing.Size(200, 20)
         Me.dateTo.TabIndex = 3
         '
-        'Button1
+        'cmdFilter
         '
-        Me.Button1.BackColor = System.Drawing.Color.Silver
-        Me.Button1.Image = My.Resources.Resources._84
-        Me.Button1.Location = New System.Drawing.Point(415, 8)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(46, 32)
-        Me.Button1.TabIndex = 2
-        Me.Button1.UseVisualStyleBackColor = False
+        Me.cmdFilter.BackColor = System.Drawing.Color.Silver
+        Me.cmdFilter.Image = My.Resources.Resources._84
+        Me.cmdFilter.Location = New System.Drawing.Point(415, 8)
+        Me.cmdFilter.Name = "cmdFilter"
+        Me.cmdFilter.Size = New System.Drawing.Size(46, 32)
+        Me.cmdFilter.TabIndex = 2
+        Me.cmdFilter.UseVisualStyleBackColor = False
         '
         'dateFrom
         '
@@ -280,7 +280,7 @@ Partial Class frmStoricoProduzione
 
     End Sub
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents Button1 As Button
+    Friend WithEvents cmdFilter As Button
     Friend WithEvents dateFrom As DateTimePicker
     Friend WithEvents sbStatusBar As StatusStrip
     Friend WithEvents cmdClose As Button

@@ -58,7 +58,7 @@ Public Class frmStoricoProduzione
     End Sub
 
     'cmdFilter
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmdFilter_Click(sender As Object, e As EventArgs) Handles cmdFilter.Click
 
         DataReportBindingSource.Filter = "TimeCol >= '" & (String.Format("{0:dd/MM/yyyy}", dateFrom.Value.Date & "'")) & " and TimeCol < '" & (String.Format("{0:dd/MM/yyyy}", dateTo.Value.Date.AddDays(1) & "'"))
 
@@ -67,7 +67,7 @@ Public Class frmStoricoProduzione
     End Sub
 
     'cmdNormalFilter
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles cmdNormalFilter.Click
+    Private Sub cmdNormalFilter_Click(sender As Object, e As EventArgs) Handles cmdNormalFilter.Click
 
         ' Tipo holds idPizza values, the combo column's ValueMember, so the filter matches ids,
         ' not displayed names.

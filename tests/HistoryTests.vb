@@ -66,12 +66,12 @@ Public Class HistoryTests
             Ui(Sub()
                    form.dateFrom.Value = #3/11/2026#
                    form.dateTo.Value = #3/11/2026#
-                   form.Button1.PerformClick()
+                   form.cmdFilter.PerformClick()
                End Sub)
             Assert.Equal({"1 BABY 11 15:30"}, shown(form))
             Ui(Sub()
                    form.dateTo.Value = #3/12/2026#
-                   form.Button1.PerformClick()
+                   form.cmdFilter.PerformClick()
                End Sub)
             Assert.Equal({"1 NORMALE 12 08:00", "2 BABY 11 15:30"}, shown(form))
         Finally
