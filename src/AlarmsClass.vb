@@ -86,7 +86,7 @@ Public Class alrAlarmSystem
 
                     ' The second field is compared as a number, so it must be numeric; any nonzero
                     ' value gives Abilitato True.
-                    Abilitato = Convert.ToBoolean(row(1) <> 0)
+                    Abilitato = (row(1) <> 0)
                     ' Collection.Add throws on a repeated key, so lines for an existing group are
                     ' added to that group instead of creating a new one.
                     If mCol.Contains(grpName) Then     'esiste già il gruppo 

@@ -168,7 +168,6 @@ Public Class clsModbusTCP
         ' Transaction id reuses the function code; replies are checked by function code and byte
         ' count, never by id.
         Dim id As UInt16 = functionCode
-        Dim address As UInt16 = startAddress
 
         Dim readBytes() As Byte
 
@@ -176,7 +175,7 @@ Public Class clsModbusTCP
         ' Connect.
         If (mConnStatus = commStatus.commDisconnected Or mConnStatus = commStatus.commBrokenAtStart) Then Return ret
 
-        Dim frame = formatReadFrame(id, address, functionCode, numberOfPoints)
+        Dim frame = formatReadFrame(id, startAddress, functionCode, numberOfPoints)
         Write(frame)
         ' Gives the device time to answer before the single receive; a reply arriving later leaves
         ' the result empty.
@@ -213,7 +212,6 @@ Public Class clsModbusTCP
     Public Sub holdRegistersSyncWrite(ByVal startAddress As UInt16, ByVal values() As UInt16)
         Dim functionCode As Byte = &H10
         Dim id As UInt16 = functionCode
-        Dim address As UInt16 = startAddress
 
         Dim readBytes() As Byte
 
@@ -221,7 +219,7 @@ Public Class clsModbusTCP
 
         ' Registers go out big-endian, two bytes each.
         Dim dt() As Byte = DataType.Word.ToByteArray(values)
-        Dim frame = formatWriteHoldingRegisters(id, address, functionCode, dt)
+        Dim frame = formatWriteHoldingRegisters(id, startAddress, functionCode, dt)
         Write(frame)
         Threading.Thread.Sleep(100)
         ' The reply is read and discarded; the connection state is not updated after.
@@ -233,13 +231,12 @@ Public Class clsModbusTCP
         Dim ret() As Boolean = {}
         Dim functionCode As Byte = &H1
         Dim id As UInt16 = functionCode
-        Dim address As UInt16 = startAddress
 
         Dim readBytes() As Byte
 
         If (mConnStatus = commStatus.commDisconnected Or mConnStatus = commStatus.commBrokenAtStart) Then Return ret
 
-        Dim frame = formatReadFrame(id, address, functionCode, numberOfPoints)
+        Dim frame = formatReadFrame(id, startAddress, functionCode, numberOfPoints)
         Write(frame)
         Threading.Thread.Sleep(100)
         readBytes = Read()

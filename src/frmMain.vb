@@ -132,17 +132,17 @@ Public Class frmMain
 		frmStoricoProduzione.Show()
 	End Sub
 
-	Public Delegate Sub gridUpdateDelegate(largeCol() As UInt16, smallCOl() As UInt16, cBits_01() As Boolean, serverStatus As clsModbusTCP.commStatus)
-	Private Sub gridUpdate_TS(largeCol() As UInt16, smallCOl() As UInt16, cBits() As Boolean, serverStatus As clsModbusTCP.commStatus)
+	Public Delegate Sub gridUpdateDelegate(largeCol() As UInt16, smallCol() As UInt16, cBits() As Boolean, serverStatus As clsModbusTCP.commStatus)
+	Private Sub gridUpdate_TS(largeCol() As UInt16, smallCol() As UInt16, cBits() As Boolean, serverStatus As clsModbusTCP.commStatus)
 		Dim d As New gridUpdateDelegate(AddressOf gridUpdate)
 		' Invoke runs the update on the UI thread and blocks the polling thread until it returns.
-		Me.Invoke(d, New Object() {largeCol, smallCOl, cBits, serverStatus})
+		Me.Invoke(d, New Object() {largeCol, smallCol, cBits, serverStatus})
 	End Sub
 	'*******
-	Public Delegate Sub panelUpdateDelegate(largeCol() As UInt16, smallCOl() As UInt16)
-	Private Sub panelUpdate_TS(largeCol() As UInt16, smallCOl() As UInt16)
+	Public Delegate Sub panelUpdateDelegate(largeCol() As UInt16, smallCol() As UInt16)
+	Private Sub panelUpdate_TS(largeCol() As UInt16, smallCol() As UInt16)
 		Dim d As New panelUpdateDelegate(AddressOf panelUpdate)
-		Me.Invoke(d, New Object() {largeCol, smallCOl})
+		Me.Invoke(d, New Object() {largeCol, smallCol})
 	End Sub
 	'*******
 	Public Delegate Sub alarmUpdateDelegate(alarmWord As UInt16)
